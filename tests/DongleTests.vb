@@ -119,7 +119,7 @@ Public Class DongleTests
     End Sub
 
     <Fact>
-    Public Sub ContinueOpensTheKeyWindowWhichLocksWhileTheKeyIsOut()
+    Public Sub ContinueOpensTheKeyWindowWhichLocksWhileTheKeyIsOutAndEndsTheProgram()
         Dim f As demo = Start()
         Dim key As Byte() = File.ReadAllBytes(systemFile)
         CType(f.Controls("btnC"), Button).PerformClick()
@@ -135,5 +135,9 @@ Public Class DongleTests
         File.WriteAllBytes(systemFile, key)
         Assert.True(WaitFor(Function() Not window.TopMost AndAlso window.WindowState = FormWindowState.Normal))
         Assert.NotEqual(FormBorderStyle.None, window.FormBorderStyle)
+
+        ' Closing the window ends the program, the hidden trial screen with it.
+        window.Close()
+        Assert.True(f.IsDisposed)
     End Sub
 End Class
