@@ -13,9 +13,16 @@ Public Class DongleTests
     Private ReadOnly systemFile As String = Path.Combine(Application.StartupPath, "System")
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        EndProgram()
+        Remove(systemFile)
+    End Sub
+
+    ' Ends what a test left open. Each Application.Exit leaves a quit message behind that would end
+    ' the next modal dialog at once: the test's own and this one are both taken here.
+    Friend Shared Sub EndProgram()
         Application.Exit()
         Application.DoEvents()
-        Remove(systemFile)
+        Application.DoEvents()
     End Sub
 
     Friend Shared Sub Remove(ByVal file As String)
@@ -106,10 +113,12 @@ Public Class DongleTests
         Dim instances As New List(Of Process)
         Try
             instances.Add(Process.Start(instance, "60"))
+            Assert.True(WaitFor(Function() Process.GetProcessesByName("dongle").Length = 1))
             Dim f As demo = Start()
             f.CheckForExistingInstance()
             Assert.False(f.IsDisposed)
             instances.Add(Process.Start(instance, "60"))
+            Assert.True(WaitFor(Function() Process.GetProcessesByName("dongle").Length = 2))
             f.CheckForExistingInstance()
             Assert.True(f.IsDisposed)
         Finally

@@ -21,8 +21,7 @@ Public Class InstallerTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Directory.SetCurrentDirectory(installerFolder)
-        Application.Exit()
-        Application.DoEvents()
+        DongleTests.EndProgram()
         DongleTests.Remove(Path.Combine(drive, "System"))
         Directory.Delete(drive, True)
     End Sub
