@@ -142,7 +142,7 @@ Public Class DongleTests
         Assert.Equal(FormBorderStyle.None, window.FormBorderStyle)
 
         File.WriteAllBytes(systemFile, key)
-        Assert.True(WaitFor(Function() Not window.TopMost AndAlso window.WindowState = FormWindowState.Normal))
+        Assert.True(WaitFor(Function() Not window.TopMost AndAlso window.WindowState = FormWindowState.Normal AndAlso window.Width < Screen.PrimaryScreen.Bounds.Width))
         Assert.NotEqual(FormBorderStyle.None, window.FormBorderStyle)
 
         ' Closing the window ends the program, the hidden trial screen with it.

@@ -10,9 +10,6 @@ Public Class dongle
 
     End Sub
 
-    ' The small window's place, kept while the desktop is locked.
-    Dim unlocked As Rectangle
-
     ' The key is the trial's System file beside the program, on the USB thumb drive: while it is
     ' missing the window covers the whole screen until it is back.
     Private Sub CheckKey(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load, Timer1.Tick
@@ -22,11 +19,8 @@ Public Class dongle
                 WindowState = FormWindowState.Normal
                 FormBorderStyle = FormBorderStyle.Sizable
                 TopMost = False
-                ' Mono forgets the size to restore once the border changes.
-                Bounds = unlocked
             End If
         ElseIf Not TopMost Then
-            unlocked = Bounds
             lblKey.Text = "The desktop is locked." & vbCrLf & "Put the USB Security Key back."
             FormBorderStyle = FormBorderStyle.None
             WindowState = FormWindowState.Maximized
