@@ -13,7 +13,7 @@ Public Class InstallerTests
 
     Public Sub New()
         Directory.CreateDirectory(drive)
-        ' The README starts the installer from its own folder, where Startup.exe lies.
+        ' The README starts the installer from its own folder.
         Directory.SetCurrentDirectory(installerFolder)
         installer = New Form1
         installer.Show()
@@ -46,8 +46,13 @@ Public Class InstallerTests
         answer.Dispose()
     End Sub
 
-    <Fact>
-    Public Sub InstallNowStartsTheKeyProgramFromTheChosenDrive()
+    ' Also started from another working folder, as a shortcut may: the installer has the key
+    ' program packed within.
+    <Theory>
+    <InlineData(True)>
+    <InlineData(False)>
+    Public Sub InstallNowStartsTheKeyProgramFromTheChosenDrive(ByVal fromOwnFolder As Boolean)
+        If Not fromOwnFolder Then Directory.SetCurrentDirectory(Path.GetTempPath())
         InstallNow("OK")
         Assert.True(File.Exists(Path.Combine(drive, "Startup.exe")))
         Assert.True(installer.IsDisposed)

@@ -16,25 +16,25 @@ Public Class Form1
     End Sub
 
     ' Class Variables
-    Private drive, Pathm As String
+    Private drive As String
 
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
         Dim resource As String = "UsbSecurityKey.exe"
-        ' Only tested for Nothing; Install copies Startup.exe from the current directory, not this
-        ' stream.
-        Dim inputStream As IO.Stream = GetResourceStream(resource)
+        ' The packed key program, which Install writes to the drive; closed when done.
+        Using inputStream As IO.Stream = GetResourceStream(resource)
 
-        ' If we have a stream then fire the Install sub
-        If Not IsNothing(inputStream) Then
+            ' If we have a stream then fire the Install sub
+            If Not IsNothing(inputStream) Then
 
-            Install()
-        Else
-            MessageBox.Show(resource, "Resource Not Found", _
-                MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                Install(inputStream)
+            Else
+                MessageBox.Show(resource, "Resource Not Found", _
+                    MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
-        End If
+            End If
+        End Using
 
     End Sub
 
@@ -73,12 +73,9 @@ Public Class Form1
     End Function
 
 
-    Private Sub Install()
+    Private Sub Install(ByVal inputStream As IO.Stream)
         Dim objDialog As New FolderBrowserDialog
-        Dim sourcePath, destPath As String
-        ' This is the working directory, which need not be this program's folder.
-        Pathm = System.IO.Directory.GetCurrentDirectory
-        Pathm += "\Startup.exe"
+        Dim destPath As String
         With objDialog
             .RootFolder = Environment.SpecialFolder.Desktop
             .SelectedPath = "c:\"
@@ -92,15 +89,13 @@ Public Class Form1
         End With
 
 
-        sourcePath = Pathm
         destPath = drive + "\Startup.exe"
-        ' File.Copy without overwrite throws if the target exists, so any earlier copy is deleted
-        ' first; deleting a missing file raises no error.
+        ' Any earlier copy is deleted first; deleting a missing file raises no error.
         File.Delete(destpath)
-        If File.Exists(sourcePath) Then
-            ' Copy the file to the new location.
-            File.Copy(sourcePath, destPath)
-        End If
+        ' Write the packed program to the new location.
+        Using outputStream As FileStream = File.Create(destPath)
+            inputStream.CopyTo(outputStream)
+        End Using
         ' The started program inherits this working directory, so Startup.exe runs with the chosen
         ' drive as its current folder.
         System.IO.Directory.SetCurrentDirectory(drive)
