@@ -1,6 +1,5 @@
 Imports System.IO
 Imports System.Reflection
-Imports System.Resources
 
 Public Class Form1
     Inherits System.Windows.Forms.Form
@@ -91,7 +90,7 @@ Public Class Form1
 
         destPath = drive + "\Startup.exe"
         ' Any earlier copy is deleted first; deleting a missing file raises no error.
-        File.Delete(destpath)
+        File.Delete(destPath)
         ' Write the packed program to the new location.
         Using outputStream As FileStream = File.Create(destPath)
             inputStream.CopyTo(outputStream)
