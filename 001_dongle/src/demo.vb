@@ -130,11 +130,11 @@ Public Class demo
         If btnC.Text = "Exit" Then
             Application.Exit()
         Else
-            Dim a As New dongle
+            Dim keyWindow As New dongle
             ' Hide, not Close: this is the form passed to Application.Run, so closing it would end
             ' the application.
             Hide()
-            a.Show()
+            keyWindow.Show()
         End If
 
     End Sub
